@@ -4,6 +4,19 @@ Imports SolidWorks.Interop.swconst
 Module Module_SW
     Public swApplication As SldWorks
 
+    '----------------------------------------------
+    ' 起動：選択を確認してダイアログを開き、閉じたら選択を解除
+    '----------------------------------------------
+    Public Sub Main()
+        swApplication = CreateObject("SldWorks.Application")
+        If CkSelectEdge(swApplication) = 0 Then
+            MsgBox("図面の要素を選択してから実行してください。", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+        Form_Draw.ShowDialog()
+        SetDisSel(swApplication)
+    End Sub
+
 '/*チェック用関数群宣言之**********************************************************************************************
     Public Function CkSelectEdge(ByVal oApp As SldWorks) As Integer
         ' Returns 1 only if at least one item is selected and all items pass. An empty selection
