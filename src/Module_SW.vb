@@ -35,7 +35,7 @@ Module Module_SW
             ' This relies on the numeric order of swSelectType_e. Any selected item whose type
             ' value is below swSelEDGES makes the whole check fail.
             If Type < swSelectType_e.swSelEDGES Then
-                CkSelectEdge = iFlg 'エラー
+                CkSelectEdge = 0 'エラー
                 Exit Function
             End If
             ' A lone sheet selection is rejected. A sheet inside a larger selection is accepted.

@@ -12,6 +12,8 @@ Public Class RuleTests
         Assert.Equal(0, CkSelectEdge(swApplication))
         Open(Drawing & "item	-1	Face1	寸法")
         Assert.Equal(0, CkSelectEdge(swApplication))
+        Open(Drawing & Note & vbLf & "item	-1	Face1	寸法")
+        Assert.Equal(0, CkSelectEdge(swApplication))
         Open(Drawing & "item	19	Sheet1	寸法" & vbLf & Note)
         Assert.Equal(1, CkSelectEdge(swApplication))
     End Sub
