@@ -87,6 +87,10 @@ Public Class Form_Draw
 
             CheckBox5.Checked = False
         Else
+            'デフォルト設定を外した時のため、保存済みのカスタム色を ColorDialog1 に読み込む
+            regKeyName = "objColor"
+            str1 = GetSetting(regName, "setting", regKeyName, "")
+            If str1 <> "" Then ColorDialog1.Color = GetColorObj(str1)
             '図面の選択されてるレイヤーの色を取得
             str1 = ComboBox1.Text
             ' The text is empty when there are no layers or the saved index was out of range.

@@ -45,6 +45,12 @@ item	1	Edge1	寸法")
         f.CheckBox5.Checked = True
         f.Button2.PerformClick()
         Assert.Equal({"Note1: colour = -1"}, Printed())
+
+        ' デフォルト設定で開いても、外せば保存済みのカスタム色に戻る
+        f = Show()
+        f.CheckBox5.Checked = False
+        f.Button2.PerformClick()
+        Assert.Equal({"Note1: colour = 16711680"}, Printed())
     End Sub
 
     <Fact>
