@@ -18,9 +18,6 @@ Public Class Form_Draw
         Dim index As Integer
         Dim flagLayer As Integer
         Dim str1 As String
-        Dim str2 As String
-        Dim ColorSet As Color
-        Dim setName As Object
         '
         Me.Text = "図面属性一括変更"
         Label1.Text = "注意事項「モデルエッジは対象外です」"
@@ -40,7 +37,7 @@ Public Class Form_Draw
         If Not LayerNameArray Is Nothing Then
             ComboBox1.Items.Clear()
             flagLayer = LayerNameArray.Length
-            For index = 0 To flagLayer - 1 Step 1
+            For index = 0 To flagLayer - 1
                 ComboBox1.Items.Add(LayerNameArray(index))
             Next
             '読み込み処理
@@ -64,8 +61,6 @@ Public Class Form_Draw
         '----------------------------------------------
         ' 図面色設定
         '----------------------------------------------
-        Dim setColor2 As Object
-
         '読み込み処理
         regKeyName = "CkBoxColorDef"
         regValue = GetSetting(regName, "setting", regKeyName, "")
@@ -80,9 +75,7 @@ Public Class Form_Draw
                 ' ColorDialog1 keeps the custom colour. Turning default mode off or switching
                 ' layers takes it back from there into PictureBox1.
                 ColorDialog1.Color = setColor
-                setColor2 = ColorDialog1.Color
-                PictureBox1.BackColor = setColor2
-                ColorSet = setColor2
+                PictureBox1.BackColor = ColorDialog1.Color
             End If
 
             CheckBox5.Checked = False
