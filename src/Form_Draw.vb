@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class Form_Draw
     Private flagLoad As Integer 'ロード完了状態
-    Private flagLayer As Integer '図面レイヤー数
+    Private layerCount As Integer '図面レイヤー数
     '----------------------------------------------
     ' フォームロード：
     '----------------------------------------------
@@ -16,7 +16,7 @@ Public Class Form_Draw
         Dim regValue As String
         Dim LayerNameArray As String()
         Dim index As Integer
-        Dim flagLayer As Integer
+        Dim layerCount As Integer
         Dim str1 As String
         '
         Me.Text = "図面属性一括変更"
@@ -36,8 +36,8 @@ Public Class Form_Draw
         ' If no layer names come back, the list stays empty and SelLayer is not read.
         If Not LayerNameArray Is Nothing Then
             ComboBox1.Items.Clear()
-            flagLayer = LayerNameArray.Length
-            For index = 0 To flagLayer - 1
+            layerCount = LayerNameArray.Length
+            For index = 0 To layerCount - 1
                 ComboBox1.Items.Add(LayerNameArray(index))
             Next
             '読み込み処理
