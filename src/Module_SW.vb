@@ -17,7 +17,7 @@ Module Module_SW
         SetDisSel(swApplication)
     End Sub
 
-'/*チェック用関数群宣言之**********************************************************************************************
+    '*** チェック用関数群
     Public Function CkSelectEdge(ByVal oApp As SldWorks) As Integer
         ' Returns 1 only if at least one item is selected and all items pass. An empty selection
         ' returns 0.
@@ -119,7 +119,7 @@ Module Module_SW
 
     End Function
 
-    'レイヤー一覧号を色コードの配列へ
+    'レイヤー一覧を色コードの配列へ
     Function GetLayersColor(ByVal oApp As SldWorks) As Object()
         Dim oModel As ModelDoc2
         Dim i As Integer
@@ -390,7 +390,7 @@ Module Module_SW
         GetLineStyleName = s
     End Function
 
-    '*** 数値を16進(20)に変換し戻す
+    '*** 数値を16進(2桁)に変換し戻す
     Public Function GetTentoSixTstr(ByVal n As Integer) As String
         Dim s As String = "", s1 As Integer, su As Integer
         ' This gives exactly two digits, with zero padding, for 0 to 255. For example 171 gives
