@@ -126,7 +126,7 @@ Module Module_SW
         Dim oWork1 As LayerMgr
         Dim oWk1 As Object, oWk2 As Object, oWk As Object
         Dim oLayer As Layer
-        Dim strName() As String
+        Dim strColor() As String
 
         oModel = oApp.ActiveDoc
         oWork1 = oModel.GetLayerManager
@@ -136,13 +136,13 @@ Module Module_SW
         For Each oWk2 In oWk1
             oLayer = oWork1.GetLayer(oWk2)
             oWk = oLayer.Color '色の情報を取り出す
-            ReDim Preserve strName(i)
+            ReDim Preserve strColor(i)
             ' Each colour value is stored as a String, so callers get text and not numbers.
-            strName(i) = oWk
+            strColor(i) = oWk
             i = i + 1 '総レイヤー数
         Next
 
-        GetLayersColor = strName
+        GetLayersColor = strColor
     End Function
 
     '文字列のコードをカラーオブジェクトに
